@@ -101,7 +101,7 @@ Namespace ASP
             Dim parser As System.Web.UI.IParserAccessor = ctrl
             ' Children are added in markup order, with literal text interleaved between controls;
             ' reordering these calls moves the controls within the rendered table.
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(0, 482, True))
+            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(0, 425, True))
             dateLabel = __BuildControllblDate()
             parser.AddParsedSubObject(dateLabel)
             parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                    </td>" & vbCrLf & "                    <td align=""right"" style=""font-weight: bold"">" & vbCrLf & "                        Re-order Level" & vbCrLf & "                    </td>" & vbCrLf & "                    <td align=""left"" style=""font-weight: bold"">" & vbCrLf & "                        "))
@@ -118,7 +118,7 @@ Namespace ASP
             parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                            "))
             printButton = __BuildControlbtnPrint()
             parser.AddParsedSubObject(printButton)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(482, 787, True))
+            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(425, 159, True))
             Return ctrl
         End Function
 
@@ -127,7 +127,7 @@ Namespace ASP
             InitializeCulture()
             Dim form As System.Web.UI.HtmlControls.HtmlForm
             Dim parser As System.Web.UI.IParserAccessor = __ctrl
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(1269, 5727, True))
+            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(584, 2064, True))
             form = __BuildControlform1()
             parser.AddParsedSubObject(form)
             parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "</body>" & vbCrLf & "</html>" & vbCrLf))
