@@ -94,30 +94,21 @@ Namespace ASP
             Dim ctrl As New System.Web.UI.HtmlControls.HtmlForm()
             form1 = ctrl
             ctrl.ID = "form1"
-            Dim dateLabel As System.Web.UI.HtmlControls.HtmlGenericControl
-            Dim minLevel, maxLevel As System.Web.UI.HtmlControls.HtmlInputCheckBox
-            Dim storeCounter As System.Web.UI.HtmlControls.HtmlInputHidden
-            Dim printButton As System.Web.UI.HtmlControls.HtmlInputButton
             Dim parser As System.Web.UI.IParserAccessor = ctrl
             ' Children are added in markup order, with literal text interleaved between controls;
             ' reordering these calls moves the controls within the rendered table.
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(0, 425, True))
-            dateLabel = __BuildControllblDate()
-            parser.AddParsedSubObject(dateLabel)
+            parser.AddParsedSubObject(__BuildControllblDate())
             parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                    </td>" & vbCrLf & "                    <td align=""right"" style=""font-weight: bold"">" & vbCrLf & "                        Re-order Level" & vbCrLf & "                    </td>" & vbCrLf & "                    <td align=""left"" style=""font-weight: bold"">" & vbCrLf & "                        "))
-            minLevel = __BuildControlchkMinLevel()
-            parser.AddParsedSubObject(minLevel)
+            parser.AddParsedSubObject(__BuildControlchkMinLevel())
             ' The label's for attribute must match the checkbox ID, so renaming either breaks the
             ' label association.
             parser.AddParsedSubObject(New System.Web.UI.LiteralControl("<label" & vbCrLf & "                            id=""lblMin"" for=""chkMinLevel"">Minimum</label>" & vbCrLf & "                        &nbsp;" & vbCrLf & "                        "))
-            maxLevel = __BuildControlchkMaxLevel()
-            parser.AddParsedSubObject(maxLevel)
+            parser.AddParsedSubObject(__BuildControlchkMaxLevel())
             parser.AddParsedSubObject(New System.Web.UI.LiteralControl("<label" & vbCrLf & "                            id=""lblMax"" for=""chkMaxLevel"">Maximum</label>" & vbCrLf & "                            "))
-            storeCounter = __BuildControlhidStorecounter()
-            parser.AddParsedSubObject(storeCounter)
+            parser.AddParsedSubObject(__BuildControlhidStorecounter())
             parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                            "))
-            printButton = __BuildControlbtnPrint()
-            parser.AddParsedSubObject(printButton)
+            parser.AddParsedSubObject(__BuildControlbtnPrint())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(425, 159, True))
             Return ctrl
         End Function
@@ -125,11 +116,9 @@ Namespace ASP
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Sub __BuildControlTree(ByVal __ctrl As pharmacystore_reorderlevelreportview_aspx)
             InitializeCulture()
-            Dim form As System.Web.UI.HtmlControls.HtmlForm
             Dim parser As System.Web.UI.IParserAccessor = __ctrl
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(584, 2064, True))
-            form = __BuildControlform1()
-            parser.AddParsedSubObject(form)
+            parser.AddParsedSubObject(__BuildControlform1())
             parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "</body>" & vbCrLf & "</html>" & vbCrLf))
         End Sub
 
